@@ -55,6 +55,9 @@ Public Class Form1
                         tmp_menu.Dock = DockStyle.Fill
 
                         MenuTab.TabPages.Add(tmp_tabpage)
+                        ' Showing the tab runs the menu's Load, which fills its items and
+                        ' defaults, before LoadData sets the saved values.
+                        MenuTab.SelectedTab = tmp_tabpage
 
                     Catch ex As Exception
                         CameraAxe.WritedebugData("error create menu " & ex.ToString, CameraAxe.DebugLevel_Enum.failure)
@@ -62,6 +65,7 @@ Public Class Form1
                 End If
             End If
         Next
+        MenuTab.SelectedIndex = 0
         ' This must run after the tabs exist, because SetControlValue only finds controls already
         ' placed on them.
         If LoadData(Application.StartupPath + System.IO.Path.DirectorySeparatorChar + "default.xml") Then

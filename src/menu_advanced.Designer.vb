@@ -285,7 +285,7 @@ Partial Class menu_advanced
         Me.Name = "menu_advanced"
         Me.Size = New System.Drawing.Size(619, 300)
         Me.Tag = "MENU_ADVANCED_SENSOR"
-        Me.Text = "Advanced"
+        Me.Texta = "Advanced"
         Me.ResumeLayout(False)
         Me.PerformLayout()
 

@@ -81,7 +81,7 @@ Partial Class menu_projectile
         Me.Name = "menu_projectile"
         Me.Size = New System.Drawing.Size(560, 249)
         Me.Tag = "MENU_PROJECTILE"
-        Me.Text = "Projectile"
+        Me.Texta = "Projectile"
         Me.ResumeLayout(False)
 
     End Sub

@@ -376,7 +376,7 @@ Partial Class menu_settings
         Me.Name = "menu_settings"
         Me.Size = New System.Drawing.Size(560, 344)
         Me.Tag = "MENU_GENERAL_SETTINGS"
-        Me.Text = "Settings"
+        Me.Texta = "Settings"
         Me.GroupBox1.ResumeLayout(False)
         Me.GroupBox1.PerformLayout()
         Me.ResumeLayout(False)
