@@ -1,5 +1,6 @@
 Imports System.IO
 Imports System.Reflection
+Imports System.Threading
 
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
@@ -31,12 +32,54 @@ Module FormHelper
     End Function
 
     ''' <summary>
-    ''' The menu of type T on its tab in the form.
+    ''' The menu of type T, its tab selected as a user selects it before clicking on it.
     ''' </summary>
     Public Function MenuOf(Of T As menu_base)(ByVal form As Form1) As T
         For Each page As TabPage In form.MenuTab.TabPages
-            If TypeOf page.Controls(0) Is T Then Return DirectCast(page.Controls(0), T)
+            If TypeOf page.Controls(0) Is T Then
+                form.MenuTab.SelectedTab = page
+                Return DirectCast(page.Controls(0), T)
+            End If
         Next
         Return Nothing
     End Function
+
+    ''' <summary>
+    ''' Runs the message loop until the condition holds or the seconds are over; gives the
+    ''' condition.
+    ''' </summary>
+    Public Function WaitUntil(ByVal condition As Func(Of Boolean), Optional ByVal seconds As Integer = 10) As Boolean
+        Dim watch As Stopwatch = Stopwatch.StartNew()
+        Do Until condition() OrElse watch.Elapsed.TotalSeconds > seconds
+            Application.DoEvents()
+            Thread.Sleep(10)
+        Loop
+        Return condition()
+    End Function
 End Module
+
+''' <summary>
+''' Closes each message box that opens while it runs, keeping its text.
+''' </summary>
+Public Class MessageBoxAnswerer
+    Implements IDisposable
+
+    Public ReadOnly Messages As New List(Of String)
+    Private WithEvents Ticker As New Windows.Forms.Timer With {.Interval = 100, .Enabled = True}
+
+    Private Sub Ticker_Tick(sender As Object, e As EventArgs) Handles Ticker.Tick
+        For Each open As Form In Application.OpenForms
+            ' Mono's message box keeps its text in this field.
+            Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+            If text IsNot Nothing Then
+                Messages.Add(text.GetValue(open))
+                open.Close()
+                Return
+            End If
+        Next
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        Ticker.Dispose()
+    End Sub
+End Class
