@@ -12,23 +12,21 @@ Module FormHelper
     Public ReadOnly DefaultXml As String = Path.Combine(Application.StartupPath, "default.xml")
 
     ''' <summary>
-    ''' Writes default.xml naming the port (none when Nothing) and holding the sections given,
-    ''' then shows a new Form1.
+    ''' Writes default.xml naming the port (none when Nothing) and the Arduino folder, and holding
+    ''' the sections given, then shows a new Form1.
     ''' </summary>
-    Public Function StartForm(ByVal comport As String, Optional ByVal sections As String = "") As Form1
-        Dim programsettings As String = ""
-        If comport IsNot Nothing Then
-            programsettings = "<section name=""programsettings""><key name=""comport"" value=""" & comport & """ /></section>"
-        End If
-        File.WriteAllText(DefaultXml, "<settings>" & programsettings & sections & "</settings>")
+    Public Function StartForm(ByVal comport As String, Optional ByVal sections As String = "", Optional ByVal arduinoDir As String = "") As Form1
+        Dim programsettings As String = "<key name=""arduino_dir"" value=""" & arduinoDir & """ />"
+        If comport IsNot Nothing Then programsettings &= "<key name=""comport"" value=""" & comport & """ />"
+        File.WriteAllText(DefaultXml, "<settings><section name=""programsettings"">" & programsettings & "</section>" & sections & "</settings>")
         Dim form As New Form1
         form.Show()
         Application.DoEvents()
         Return form
     End Function
 
-    Public Function CallPrivate(ByVal form As Form1, ByVal name As String, ByVal ParamArray args() As Object) As Object
-        Return GetType(Form1).GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(form, args)
+    Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
+        Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function
 
     ''' <summary>
@@ -59,9 +57,10 @@ Module FormHelper
 End Module
 
 ''' <summary>
-''' Closes each message box that opens while it runs, keeping its text.
+''' Closes each message box and dialog that opens over Form1 while it runs, keeping the texts of
+''' the message boxes.
 ''' </summary>
-Public Class MessageBoxAnswerer
+Public Class DialogCloser
     Implements IDisposable
 
     Public ReadOnly Messages As New List(Of String)
@@ -71,8 +70,8 @@ Public Class MessageBoxAnswerer
         For Each open As Form In Application.OpenForms
             ' Mono's message box keeps its text in this field.
             Dim text As FieldInfo = open.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-            If text IsNot Nothing Then
-                Messages.Add(text.GetValue(open))
+            If text IsNot Nothing Then Messages.Add(text.GetValue(open))
+            If Not TypeOf open Is Form1 Then
                 open.Close()
                 Return
             End If

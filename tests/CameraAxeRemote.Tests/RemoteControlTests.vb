@@ -95,7 +95,7 @@ Public Class RemoteControlTests
 
     <Fact>
     Public Sub UseSelectedPortTellsWhetherTheBoxAnswered()
-        Using box As New BoxStandIn(), silent As New BoxStandIn(Nothing), answers As New MessageBoxAnswerer()
+        Using box As New BoxStandIn(), silent As New BoxStandIn(Nothing), answers As New DialogCloser()
             Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe")
             Try
                 Dim settings As menu_settings = MenuOf(Of menu_settings)(form)
