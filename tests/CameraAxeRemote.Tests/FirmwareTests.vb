@@ -17,7 +17,8 @@ Public Class FirmwareTests
                 settings.CheckBox1.Checked = True
                 settings.CheckBox5.Checked = True
                 settings.Button1.PerformClick()
-                Assert.True(WaitUntil(Function() settings.Label4.Text = "done", 120), "Label4: " & settings.Label4.Text)
+                WaitUntil(Function() settings.Label4.Text = "done" OrElse settings.Label4.Text.EndsWith("failed"), 120)
+                Assert.Equal("done", settings.Label4.Text)
                 Assert.Empty(dialogs.Messages)
 
                 Dim sketch() As String = File.ReadAllLines(Path.Combine(Application.StartupPath, "obj", "cameraAxe.cpp"))
