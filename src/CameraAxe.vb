@@ -1243,8 +1243,9 @@ error_compiling:
         End Function
         Private Sub proc_DataReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
             ' Called on thread-pool threads for both streams, so stdout and stderr lines
-            ' interleave in cmdtext.
-            cmdtext &= e.Data & vbCrLf
+            ' interleave in cmdtext. The end of a stream (Data Nothing) adds no line, so it
+            ' cannot come before avr-size's two lines that GetFlashSize reads.
+            If e.Data IsNot Nothing Then cmdtext &= e.Data & vbCrLf
         End Sub
 
         Private Function GetShortedLine(ByVal programline As String) As String

@@ -17,7 +17,7 @@ Public Class FirmwareTests
                 settings.CheckBox1.Checked = True
                 settings.CheckBox5.Checked = True
                 settings.Button1.PerformClick()
-                WaitUntil(Function() settings.Label4.Text = "done" OrElse settings.Label4.Text.EndsWith("failed"), 120)
+                WaitUntil(Function() settings.Button1.Enabled, 120)
                 Assert.Equal("done", settings.Label4.Text)
                 Assert.Empty(dialogs.Messages)
 

@@ -2,6 +2,8 @@ Public Class StartTests
 
     <Fact>
     Public Sub StartShowsTheMenusWithDefaultXmlAndOfflineWithoutADevice()
+        Dim log As New IO.FileInfo(IO.Path.Combine(Application.StartupPath, "log.txt"))
+        Dim logged As Long = If(log.Exists, log.Length, 0)
         Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe", "<section name=""Gravity""><key name=""EEPROM_GRAVITY_SENSOR_DISTANCE"" value=""250"" /></section>")
         Try
             Dim names As New List(Of String)
@@ -16,6 +18,8 @@ Public Class StartTests
             Assert.EndsWith("!!! offline !!!", form.Text)
             Assert.False(form.Button3.Enabled)
             Assert.False(MenuOf(Of menu_gravity)(form).Button4.Enabled)
+            log.Refresh()
+            Assert.True(log.Length > logged, "log.txt beside the program grows")
         Finally
             form.Close()
         End Try
