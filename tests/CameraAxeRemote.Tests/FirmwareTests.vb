@@ -11,8 +11,7 @@ Public Class FirmwareTests
         File.Copy(Path.Combine(BoxStandIn.StubsBin(), "..", "cameraAxe", "cameraAxe.ino"), Path.Combine(sketchFolder, "cameraAxe.ino"), True)
         File.Delete("compile.txt")
         Using box As New BoxStandIn(), dialogs As New DialogCloser()
-            Dim form As Form1 = StartForm(box.Port, arduinoDir:=ArduinoFolder)
-            Try
+            WithForm(Sub(form)
                 Dim settings As menu_settings = MenuOf(Of menu_settings)(form)
                 settings.CheckBox1.Checked = True
                 settings.CheckBox5.Checked = True
@@ -32,9 +31,7 @@ Public Class FirmwareTests
                 Assert.Matches("^uploaded [1-9][0-9]* bytes$", uploaded)
                 Assert.Contains("received G", printed.GetRange(printed.IndexOf(uploaded), printed.Count - printed.IndexOf(uploaded)))
                 Assert.DoesNotContain("offline", form.Text)
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port, arduinoDir:=ArduinoFolder)
         End Using
     End Sub
 
@@ -64,8 +61,7 @@ Public Class FirmwareTests
     <Fact>
     Public Sub ArduinoFolderButtonTakesOnlyAnArduinoFolder()
         Using dialogs As New DialogCloser()
-            Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe", arduinoDir:=Path.GetTempPath())
-            Try
+            WithForm(Sub(form)
                 Dim settings As menu_settings = MenuOf(Of menu_settings)(form)
                 ' The dialog is closed unanswered, so it keeps the folder it was opened on.
                 settings.Button3.PerformClick()
@@ -75,9 +71,7 @@ Public Class FirmwareTests
                 Assert.Equal(ArduinoFolder, settings.TextBox1.Text)
                 Assert.Equal(ArduinoFolder, CameraAxe.ArduinoSettings.arduino_dir)
                 Assert.False(settings.VerifyArduino(Path.Combine(ArduinoFolder, "libraries")))
-            Finally
-                form.Close()
-            End Try
+            End Sub, "/dev/ttyNoCameraAxe", arduinoDir:=Path.GetTempPath())
         End Using
     End Sub
 

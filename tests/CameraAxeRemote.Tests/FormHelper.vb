@@ -25,6 +25,18 @@ Module FormHelper
         Return form
     End Function
 
+    ''' <summary>
+    ''' Runs the steps on a Form1 started as StartForm does, and closes it after them.
+    ''' </summary>
+    Public Sub WithForm(ByVal steps As Action(Of Form1), ByVal comport As String, Optional ByVal sections As String = "", Optional ByVal arduinoDir As String = "")
+        Dim form As Form1 = StartForm(comport, sections, arduinoDir)
+        Try
+            steps(form)
+        Finally
+            form.Close()
+        End Try
+    End Sub
+
     Public Function CallPrivate(ByVal target As Object, ByVal name As String, ByVal ParamArray args() As Object) As Object
         Return target.GetType().GetMethod(name, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(target, args)
     End Function

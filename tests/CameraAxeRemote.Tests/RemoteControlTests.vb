@@ -7,25 +7,21 @@ Public Class RemoteControlTests
     <Fact>
     Public Sub ConnectPutsTheMenusOfTheBoxOnlineAndTheOthersOffline()
         Using box As New BoxStandIn("0499")
-            Dim form As Form1 = StartForm(box.Port)
-            Try
+            WithForm(Sub(form)
                 Assert.Equal(0, CameraAxe.InitCom(box.Port))
                 Assert.DoesNotContain("offline", form.Text)
                 Assert.True(form.Button3.Enabled)
                 Assert.True(MenuOf(Of menu_gravity)(form).Button4.Enabled)
                 Assert.True(MenuOf(Of menu_settings)(form).Button4.Enabled)
                 Assert.False(MenuOf(Of menu_advanced)(form).Button5.Enabled)
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port)
         End Using
     End Sub
 
     <Fact>
     Public Sub SendSettingsSendsEachValueScaledToItsAddress()
         Using box As New BoxStandIn()
-            Dim form As Form1 = StartForm(box.Port)
-            Try
+            WithForm(Sub(form)
                 Dim gravity As menu_gravity = MenuOf(Of menu_gravity)(form)
                 gravity.ValueControl20.Value = "2.5"
                 gravity.ValueControl1.Value = "1"
@@ -34,17 +30,14 @@ Public Class RemoteControlTests
                 Assert.True(WaitUntil(Function() Not form.ProgressBar1.Visible))
                 Dim addresses = AddressesFor(0, 1, 2, 3, 4, 99)
                 Assert.Equal({"S" & addresses.EEPROM_GRAVITY_SENSOR_DISTANCE & " 25", "S" & addresses.EEPROM_GRAVITY_INCH_CM & " 1"}, box.Received().FindAll(Function(line) line.StartsWith("S")))
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port)
         End Using
     End Sub
 
     <Fact>
     Public Sub ValveSendsOnlyTheFirstNumValvesTabs()
         Using box As New BoxStandIn()
-            Dim form As Form1 = StartForm(box.Port)
-            Try
+            WithForm(Sub(form)
                 Dim valve As menu_valve = MenuOf(Of menu_valve)(form)
                 valve.ValueControl19.Value = "2"
                 valve.Button1.PerformClick()
@@ -55,49 +48,40 @@ Public Class RemoteControlTests
                 Assert.Contains("S" & addresses.EEPROM_VALVE_V1_DROP1_SIZE & " 4|", sent)
                 Assert.Contains("S" & addresses.EEPROM_VALVE_V2_DROP1_DELAY & " 0|", sent)
                 Assert.DoesNotContain("S" & addresses.EEPROM_VALVE_V3_DROP1_DELAY & " ", sent)
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port)
         End Using
     End Sub
 
     <Fact>
     Public Sub ActivateSendsTheMenuIndexOfTheSelectedTabThenA()
         Using box As New BoxStandIn()
-            Dim form As Form1 = StartForm(box.Port)
-            Try
+            WithForm(Sub(form)
                 MenuOf(Of menu_gravity)(form)
                 form.Button3.PerformClick()
                 Dim addresses = AddressesFor(0, 1, 2, 3, 4, 99)
                 Assert.True(WaitUntil(Function() box.Received().Contains("A")))
                 Assert.Equal({"S" & addresses.EEPROM_ACTIVE_MENU & " " & addresses.MENU_GRAVITY, "A"}, box.Received().GetRange(box.Received().Count - 2, 2))
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port)
         End Using
     End Sub
 
     <Fact>
     Public Sub AValueReportedByTheBoxIsShownAndItsTabSelected()
         Using box As New BoxStandIn()
-            Dim form As Form1 = StartForm(box.Port)
-            Try
+            WithForm(Sub(form)
                 Dim advanced As menu_advanced = MenuOf(Of menu_advanced)(form)
                 MenuOf(Of menu_gravity)(form)
                 box.Type("S" & AddressesFor(0, 1, 2, 3, 4, 99).EEPROM_ADV_DEVICE_DELAY1 & " 55")
                 Assert.True(WaitUntil(Function() advanced.ValueControl21.Value = "5.5"))
                 Assert.True(WaitUntil(Function() form.MenuTab.SelectedTab Is advanced.Parent))
-            Finally
-                form.Close()
-            End Try
+            End Sub, box.Port)
         End Using
     End Sub
 
     <Fact>
     Public Sub UseSelectedPortTellsWhetherTheBoxAnswered()
         Using box As New BoxStandIn(), silent As New BoxStandIn(Nothing), answers As New DialogCloser()
-            Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe")
-            Try
+            WithForm(Sub(form)
                 Dim settings As menu_settings = MenuOf(Of menu_settings)(form)
                 For Each port As String In {box.Port, "/dev/ttyNoCameraAxe", silent.Port}
                     settings.ComboBox1.Items.Add(port)
@@ -106,23 +90,18 @@ Public Class RemoteControlTests
                 Next
                 Assert.Equal({"talk to camera axe successfull", "no connected device found", "device found, but it looks as it doesn't have the remote control extenstion"}, answers.Messages)
                 Assert.Equal(box.Port, CameraAxe.ArduinoSettings.comport)
-            Finally
-                form.Close()
-            End Try
+            End Sub, "/dev/ttyNoCameraAxe")
         End Using
     End Sub
 
     <Fact>
     Public Sub InitComGivesMinus2ForAPortThatCannotOpenAndMinus10WhenNothingAnswers()
         Using silent As New BoxStandIn(Nothing)
-            Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe")
-            Try
+            WithForm(Sub(form)
                 Assert.Equal(-10, CameraAxe.InitCom(silent.Port))
                 Assert.Equal(-2, CameraAxe.InitCom("/dev/ttyNoCameraAxe"))
                 Assert.EndsWith("!!! offline !!!", form.Text)
-            Finally
-                form.Close()
-            End Try
+            End Sub, "/dev/ttyNoCameraAxe")
         End Using
     End Sub
 

@@ -4,8 +4,7 @@ Public Class StartTests
     Public Sub StartShowsTheMenusWithDefaultXmlAndOfflineWithoutADevice()
         Dim log As New IO.FileInfo(IO.Path.Combine(Application.StartupPath, "log.txt"))
         Dim logged As Long = If(log.Exists, log.Length, 0)
-        Dim form As Form1 = StartForm("/dev/ttyNoCameraAxe", "<section name=""Gravity""><key name=""EEPROM_GRAVITY_SENSOR_DISTANCE"" value=""250"" /></section>")
-        Try
+        WithForm(Sub(form)
             Dim names As New List(Of String)
             For Each page As TabPage In form.MenuTab.TabPages
                 names.Add(page.Text)
@@ -20,9 +19,7 @@ Public Class StartTests
             Assert.False(MenuOf(Of menu_gravity)(form).Button4.Enabled)
             log.Refresh()
             Assert.True(log.Length > logged, "log.txt beside the program grows")
-        Finally
-            form.Close()
-        End Try
+        End Sub, "/dev/ttyNoCameraAxe", "<section name=""Gravity""><key name=""EEPROM_GRAVITY_SENSOR_DISTANCE"" value=""250"" /></section>")
     End Sub
 
     <Fact>
@@ -39,12 +36,9 @@ Public Class StartTests
                                     Next
                                 End Sub
         answer.Start()
-        Dim form As Form1 = StartForm(Nothing)
-        Try
+        WithForm(Sub(form)
             Assert.Equal("/dev/ttyTyped", CameraAxe.ArduinoSettings.comport)
-        Finally
-            form.Close()
-        End Try
+        End Sub, Nothing)
     End Sub
 
 End Class
