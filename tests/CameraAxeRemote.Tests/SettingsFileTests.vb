@@ -24,6 +24,7 @@ Public Class SettingsFileTests
             Assert.True(MenuOf(Of menu_settings)(form).CheckBox3.Checked)
             Assert.Equal("current Setting: " & Path.GetFileName(file), form.Label1.Text)
         End Sub, "/dev/ttyNoCameraAxe")
+        System.IO.File.Delete(file)
     End Sub
 
     <Fact>
@@ -33,6 +34,7 @@ Public Class SettingsFileTests
         WithForm(Sub(form)
             Assert.False(CallPrivate(form, "LoadData", file))
         End Sub, "/dev/ttyNoCameraAxe")
+        System.IO.File.Delete(file)
     End Sub
 
 End Class
