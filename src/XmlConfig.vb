@@ -63,11 +63,12 @@ Public Class XmlConfig
     ''' </summary>
     Public Function GetSectionNames(ByVal section As String) As List(Of String)
         Dim names As New List(Of String)
+        Dim sectionElement As XmlElement = FindSection(section)
         Dim nodes As XmlNodeList
         If section = "" Then
             nodes = Document.DocumentElement.SelectNodes("section")
-        ElseIf FindSection(section) IsNot Nothing Then
-            nodes = FindSection(section).SelectNodes("key")
+        ElseIf sectionElement IsNot Nothing Then
+            nodes = sectionElement.SelectNodes("key")
         Else
             Return names
         End If
