@@ -13,23 +13,15 @@ Module FormHelper
 
     ''' <summary>
     ''' Writes default.xml naming the port (none when Nothing) and the Arduino folder, and holding
-    ''' the sections given, then shows a new Form1.
+    ''' the sections given, shows a new Form1, runs the steps on it and closes it after them.
     ''' </summary>
-    Public Function StartForm(ByVal comport As String, Optional ByVal sections As String = "", Optional ByVal arduinoDir As String = "") As Form1
+    Public Sub WithForm(ByVal steps As Action(Of Form1), ByVal comport As String, Optional ByVal sections As String = "", Optional ByVal arduinoDir As String = "")
         Dim programsettings As String = "<key name=""arduino_dir"" value=""" & arduinoDir & """ />"
         If comport IsNot Nothing Then programsettings &= "<key name=""comport"" value=""" & comport & """ />"
         File.WriteAllText(DefaultXml, "<settings><section name=""programsettings"">" & programsettings & "</section>" & sections & "</settings>")
         Dim form As New Form1
         form.Show()
         Application.DoEvents()
-        Return form
-    End Function
-
-    ''' <summary>
-    ''' Runs the steps on a Form1 started as StartForm does, and closes it after them.
-    ''' </summary>
-    Public Sub WithForm(ByVal steps As Action(Of Form1), ByVal comport As String, Optional ByVal sections As String = "", Optional ByVal arduinoDir As String = "")
-        Dim form As Form1 = StartForm(comport, sections, arduinoDir)
         Try
             steps(form)
         Finally

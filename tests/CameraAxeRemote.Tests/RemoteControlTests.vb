@@ -1,8 +1,7 @@
 Public Class RemoteControlTests
 
-    Private Shared Function AddressesFor(ByVal ParamArray menus() As CameraAxe.CameraAxe_EEpromAddress.MenuNumbers) As CameraAxe.CameraAxe_EEpromAddress
-        Return New CameraAxe.CameraAxe_EEpromAddress(New List(Of CameraAxe.CameraAxe_EEpromAddress.MenuNumbers)(menus))
-    End Function
+    ' The addresses for the device stand-in's default menu list, 000102030499.
+    Private Shared ReadOnly Addresses As New CameraAxe.CameraAxe_EEpromAddress(New List(Of CameraAxe.CameraAxe_EEpromAddress.MenuNumbers) From {0, 1, 2, 3, 4, 99})
 
     <Fact>
     Public Sub ConnectPutsTheMenusOfTheBoxOnlineAndTheOthersOffline()
@@ -28,8 +27,7 @@ Public Class RemoteControlTests
                 gravity.Button4.PerformClick()
                 Assert.True(form.ProgressBar1.Visible)
                 Assert.True(WaitUntil(Function() Not form.ProgressBar1.Visible))
-                Dim addresses = AddressesFor(0, 1, 2, 3, 4, 99)
-                Assert.Equal({"S" & addresses.EEPROM_GRAVITY_SENSOR_DISTANCE & " 25", "S" & addresses.EEPROM_GRAVITY_INCH_CM & " 1"}, box.Received().FindAll(Function(line) line.StartsWith("S")))
+                Assert.Equal({"S" & Addresses.EEPROM_GRAVITY_SENSOR_DISTANCE & " 25", "S" & Addresses.EEPROM_GRAVITY_INCH_CM & " 1"}, box.Received().FindAll(Function(line) line.StartsWith("S")))
             End Sub, box.Port)
         End Using
     End Sub
@@ -42,12 +40,11 @@ Public Class RemoteControlTests
                 valve.ValueControl19.Value = "2"
                 valve.Button1.PerformClick()
                 Assert.True(WaitUntil(Function() Not form.ProgressBar1.Visible))
-                Dim addresses = AddressesFor(0, 1, 2, 3, 4, 99)
                 Dim sent As String = String.Join("|", box.Received()) & "|"
-                Assert.Contains("S" & addresses.EEPROM_VALVE_NUM_VALVES & " 2|", sent)
-                Assert.Contains("S" & addresses.EEPROM_VALVE_V1_DROP1_SIZE & " 4|", sent)
-                Assert.Contains("S" & addresses.EEPROM_VALVE_V2_DROP1_DELAY & " 0|", sent)
-                Assert.DoesNotContain("S" & addresses.EEPROM_VALVE_V3_DROP1_DELAY & " ", sent)
+                Assert.Contains("S" & Addresses.EEPROM_VALVE_NUM_VALVES & " 2|", sent)
+                Assert.Contains("S" & Addresses.EEPROM_VALVE_V1_DROP1_SIZE & " 4|", sent)
+                Assert.Contains("S" & Addresses.EEPROM_VALVE_V2_DROP1_DELAY & " 0|", sent)
+                Assert.DoesNotContain("S" & Addresses.EEPROM_VALVE_V3_DROP1_DELAY & " ", sent)
             End Sub, box.Port)
         End Using
     End Sub
@@ -58,9 +55,8 @@ Public Class RemoteControlTests
             WithForm(Sub(form)
                 MenuOf(Of menu_gravity)(form)
                 form.Button3.PerformClick()
-                Dim addresses = AddressesFor(0, 1, 2, 3, 4, 99)
                 Assert.True(WaitUntil(Function() box.Received().Contains("A")))
-                Assert.Equal({"S" & addresses.EEPROM_ACTIVE_MENU & " " & addresses.MENU_GRAVITY, "A"}, box.Received().GetRange(box.Received().Count - 2, 2))
+                Assert.Equal({"S" & Addresses.EEPROM_ACTIVE_MENU & " " & Addresses.MENU_GRAVITY, "A"}, box.Received().GetRange(box.Received().Count - 2, 2))
             End Sub, box.Port)
         End Using
     End Sub
@@ -71,7 +67,7 @@ Public Class RemoteControlTests
             WithForm(Sub(form)
                 Dim advanced As menu_advanced = MenuOf(Of menu_advanced)(form)
                 MenuOf(Of menu_gravity)(form)
-                box.Type("S" & AddressesFor(0, 1, 2, 3, 4, 99).EEPROM_ADV_DEVICE_DELAY1 & " 55")
+                box.Type("S" & Addresses.EEPROM_ADV_DEVICE_DELAY1 & " 55")
                 Assert.True(WaitUntil(Function() advanced.ValueControl21.Value = "5.5"))
                 Assert.True(WaitUntil(Function() form.MenuTab.SelectedTab Is advanced.Parent))
             End Sub, box.Port)
