@@ -35,6 +35,8 @@ Partial Class menu_valve
         Me.ValueControl1 = New CameraAxeRemote.ValueControl
         Me.ValueControl2 = New CameraAxeRemote.ValueControl
         Me.ValueControl3 = New CameraAxeRemote.ValueControl
+        Me.ValueControl20 = New CameraAxeRemote.ValueControl
+        Me.ValueControl21 = New CameraAxeRemote.ValueControl
         Me.ValueControl4 = New CameraAxeRemote.ValueControl
         Me.ValueControl5 = New CameraAxeRemote.ValueControl
         Me.ValueControl6 = New CameraAxeRemote.ValueControl
@@ -172,9 +174,9 @@ Partial Class menu_valve
         '
         'TabPage2
         '
-        Me.TabPage2.Controls.Add(Me.ValueControl1)
+        Me.TabPage2.Controls.Add(Me.ValueControl20)
         Me.TabPage2.Controls.Add(Me.ValueControl2)
-        Me.TabPage2.Controls.Add(Me.ValueControl3)
+        Me.TabPage2.Controls.Add(Me.ValueControl21)
         Me.TabPage2.Controls.Add(Me.ValueControl4)
         Me.TabPage2.Controls.Add(Me.ValueControl5)
         Me.TabPage2.Controls.Add(Me.ValueControl6)
@@ -186,16 +188,16 @@ Partial Class menu_valve
         Me.TabPage2.Text = "Valve 2"
         Me.TabPage2.UseVisualStyleBackColor = True
         '
-        'ValueControl1
+        'ValueControl20
         '
-        Me.ValueControl1.DecimalPresicion = 0
-        Me.ValueControl1.Description = "Drop3 Size"
-        Me.ValueControl1.Location = New System.Drawing.Point(6, 138)
-        Me.ValueControl1.Name = "ValueControl1"
-        Me.ValueControl1.Size = New System.Drawing.Size(165, 23)
-        Me.ValueControl1.TabIndex = 28
-        Me.ValueControl1.Tag = "EEPROM_VALVE_V2_DROP3_SIZE"
-        Me.ValueControl1.Value = "0"
+        Me.ValueControl20.DecimalPresicion = 0
+        Me.ValueControl20.Description = "Drop3 Size"
+        Me.ValueControl20.Location = New System.Drawing.Point(6, 138)
+        Me.ValueControl20.Name = "ValueControl20"
+        Me.ValueControl20.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl20.TabIndex = 28
+        Me.ValueControl20.Tag = "EEPROM_VALVE_V2_DROP3_SIZE"
+        Me.ValueControl20.Value = "0"
         '
         'ValueControl2
         '
@@ -208,16 +210,16 @@ Partial Class menu_valve
         Me.ValueControl2.Tag = "EEPROM_VALVE_V2_DROP3_DELAY"
         Me.ValueControl2.Value = "0"
         '
-        'ValueControl3
+        'ValueControl21
         '
-        Me.ValueControl3.DecimalPresicion = 0
-        Me.ValueControl3.Description = "Drop2 Size"
-        Me.ValueControl3.Location = New System.Drawing.Point(6, 83)
-        Me.ValueControl3.Name = "ValueControl3"
-        Me.ValueControl3.Size = New System.Drawing.Size(165, 23)
-        Me.ValueControl3.TabIndex = 26
-        Me.ValueControl3.Tag = "EEPROM_VALVE_V2_DROP2_SIZE"
-        Me.ValueControl3.Value = "0"
+        Me.ValueControl21.DecimalPresicion = 0
+        Me.ValueControl21.Description = "Drop2 Size"
+        Me.ValueControl21.Location = New System.Drawing.Point(6, 83)
+        Me.ValueControl21.Name = "ValueControl21"
+        Me.ValueControl21.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl21.TabIndex = 26
+        Me.ValueControl21.Tag = "EEPROM_VALVE_V2_DROP2_SIZE"
+        Me.ValueControl21.Value = "0"
         '
         'ValueControl4
         '
@@ -544,6 +546,8 @@ Partial Class menu_valve
     Friend WithEvents ValueControl4 As CameraAxeRemote.ValueControl
     Friend WithEvents ValueControl5 As CameraAxeRemote.ValueControl
     Friend WithEvents ValueControl6 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl20 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl21 As CameraAxeRemote.ValueControl
     Friend WithEvents TabPage3 As System.Windows.Forms.TabPage
     Friend WithEvents ValueControl7 As CameraAxeRemote.ValueControl
     Friend WithEvents ValueControl8 As CameraAxeRemote.ValueControl

@@ -44,6 +44,8 @@ Public Class RemoteControlTests
                 Assert.Contains("S" & Addresses.EEPROM_VALVE_NUM_VALVES & " 2|", sent)
                 Assert.Contains("S" & Addresses.EEPROM_VALVE_V1_DROP1_SIZE & " 4|", sent)
                 Assert.Contains("S" & Addresses.EEPROM_VALVE_V2_DROP1_DELAY & " 0|", sent)
+                Assert.Contains("S" & Addresses.EEPROM_VALVE_V2_DROP2_SIZE & " 0|", sent)
+                Assert.Contains("S" & Addresses.EEPROM_VALVE_V2_DROP3_SIZE & " 0|", sent)
                 Assert.DoesNotContain("S" & Addresses.EEPROM_VALVE_V3_DROP1_DELAY & " ", sent)
             End Sub, box.Port)
         End Using
