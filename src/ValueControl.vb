@@ -30,6 +30,12 @@ Public Class ValueControl
         Controls.Add(ValueBox)
     End Sub
 
+    ' The box is never wider than the control, so a narrow control shows its value.
+    Protected Overrides Sub OnLayout(ByVal e As LayoutEventArgs)
+        ValueBox.Width = Math.Min(ValueBox.Width, ClientSize.Width)
+        MyBase.OnLayout(e)
+    End Sub
+
     Public Property Description As String
         Get
             Return DescriptionLabel.Text

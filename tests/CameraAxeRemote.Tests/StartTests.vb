@@ -12,6 +12,9 @@ Public Class StartTests
             names.Sort()
             Assert.Equal({"Advanced", "Gravity", "Intervalometer", "Projectile", "Settings", "Valve"}, names)
             Assert.Equal("current Setting: default.xml", form.Label1.Text)
+            For Each field As Control In MenuOf(Of menu_intervalometer)(form).Controls
+                If TypeOf field Is ValueControl Then Assert.True(field.ClientRectangle.Contains(field.Controls(1).Bounds), field.Name & " holds its value box")
+            Next
             Assert.Equal("25", MenuOf(Of menu_gravity)(form).ValueControl20.Value)
             Assert.True(MenuOf(Of menu_settings)(form).ComboBox1.Items.Contains("/dev/ttyNoCameraAxe"))
             Assert.EndsWith("!!! offline !!!", form.Text)
