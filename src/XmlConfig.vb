@@ -18,29 +18,26 @@ Public Class XmlConfig
         End If
     End Sub
 
-    Private Function FindSection(ByVal section As String) As XmlElement
-        For Each element As XmlElement In Document.DocumentElement.SelectNodes("section")
-            If element.GetAttribute("name") = section Then Return element
-        Next
-        Return Nothing
-    End Function
-
-    Private Function FindKey(ByVal sectionElement As XmlElement, ByVal key As String) As XmlElement
-        If sectionElement Is Nothing Then Return Nothing
-        For Each element As XmlElement In sectionElement.SelectNodes("key")
-            If element.GetAttribute("name") = key Then Return element
+    ''' <summary>
+    ''' The child element of parent with that tag and name attribute; Nothing where none is, or
+    ''' where parent is Nothing.
+    ''' </summary>
+    Private Function FindChild(ByVal parent As XmlElement, ByVal tagName As String, ByVal name As String) As XmlElement
+        If parent Is Nothing Then Return Nothing
+        For Each element As XmlElement In parent.SelectNodes(tagName)
+            If element.GetAttribute("name") = name Then Return element
         Next
         Return Nothing
     End Function
 
     Public Sub WriteValue(ByVal section As String, ByVal key As String, ByVal value As String)
-        Dim sectionElement As XmlElement = FindSection(section)
+        Dim sectionElement As XmlElement = FindChild(Document.DocumentElement, "section", section)
         If sectionElement Is Nothing Then
             sectionElement = Document.CreateElement("section")
             sectionElement.SetAttribute("name", section)
             Document.DocumentElement.AppendChild(sectionElement)
         End If
-        Dim keyElement As XmlElement = FindKey(sectionElement, key)
+        Dim keyElement As XmlElement = FindChild(sectionElement, "key", key)
         If keyElement Is Nothing Then
             keyElement = Document.CreateElement("key")
             keyElement.SetAttribute("name", key)
@@ -53,7 +50,7 @@ Public Class XmlConfig
     ''' Gives defaultValue only where the key is missing.
     ''' </summary>
     Public Function ReadString(ByVal section As String, ByVal key As String, ByVal defaultValue As String) As String
-        Dim keyElement As XmlElement = FindKey(FindSection(section), key)
+        Dim keyElement As XmlElement = FindChild(FindChild(Document.DocumentElement, "section", section), "key", key)
         If keyElement Is Nothing Then Return defaultValue
         Return keyElement.GetAttribute("value")
     End Function
@@ -63,16 +60,9 @@ Public Class XmlConfig
     ''' </summary>
     Public Function GetSectionNames(ByVal section As String) As List(Of String)
         Dim names As New List(Of String)
-        Dim sectionElement As XmlElement = FindSection(section)
-        Dim nodes As XmlNodeList
-        If section = "" Then
-            nodes = Document.DocumentElement.SelectNodes("section")
-        ElseIf sectionElement IsNot Nothing Then
-            nodes = sectionElement.SelectNodes("key")
-        Else
-            Return names
-        End If
-        For Each element As XmlElement In nodes
+        Dim parent As XmlElement = If(section = "", Document.DocumentElement, FindChild(Document.DocumentElement, "section", section))
+        If parent Is Nothing Then Return names
+        For Each element As XmlElement In parent.SelectNodes(If(section = "", "section", "key"))
             names.Add(element.GetAttribute("name"))
         Next
         Return names
