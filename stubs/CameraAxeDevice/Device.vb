@@ -127,10 +127,7 @@ Module Device
         bytes(0) = &H14
         data.CopyTo(bytes, 1)
         bytes(bytes.Length - 1) = &H10
-        SyncLock PortLock
-            PortOut.Write(bytes, 0, bytes.Length)
-            PortOut.Flush()
-        End SyncLock
+        Write(bytes)
     End Sub
 
     Private Sub Answer(ByVal line As String)
@@ -149,12 +146,15 @@ Module Device
     End Sub
 
     Private Sub Send(ByVal line As String)
-        Dim bytes() As Byte = Encoding.ASCII.GetBytes(line & vbCr)
+        Write(Encoding.ASCII.GetBytes(line & vbCr))
+        Console.WriteLine("sent " & line)
+    End Sub
+
+    Private Sub Write(ByVal bytes() As Byte)
         SyncLock PortLock
             PortOut.Write(bytes, 0, bytes.Length)
             PortOut.Flush()
         End SyncLock
-        Console.WriteLine("sent " & line)
     End Sub
 
     ''' <summary>
