@@ -504,13 +504,13 @@ Public Class CameraAxe
             myStopwatch.Start()
             ' Each GetAdvMenus attempt waits up to 150 ms for the G reply, so this retries for
             ' about 3 s. On timeout, result keeps the last code: -10 for no answer, -20 for a
-            ' wrong answer.
+            ' wrong answer, and the form stays offline.
             Do Until myStopwatch.ElapsedMilliseconds > 3000
                 result = GetAdvMenus()
                 Application.DoEvents()
                 If result = 0 Then Exit Do
             Loop
-            SetOnline(True)
+            SetOnline(result = 0)
             Return result
         Catch ex As Exception
             WritedebugData(ex.ToString, DebugLevel_Enum.failure)

@@ -97,6 +97,8 @@ Public Class RemoteControlTests
         Using silent As New BoxStandIn(Nothing)
             WithForm(Sub(form)
                 Assert.Equal(-10, CameraAxe.InitCom(silent.Port))
+                Assert.EndsWith("!!! offline !!!", form.Text)
+                Assert.False(form.Button3.Enabled)
                 Assert.Equal(-2, CameraAxe.InitCom("/dev/ttyNoCameraAxe"))
                 Assert.EndsWith("!!! offline !!!", form.Text)
             End Sub, "/dev/ttyNoCameraAxe")
