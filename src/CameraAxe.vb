@@ -439,15 +439,18 @@ Public Class CameraAxe
     Public Shared Event GotNewValue(ByVal name As String, ByVal datas As String)
     ''' <summary>
     ''' Opened in append mode when the class is first used and flushed after every line, so the log
-    ''' keeps everything written before a crash.
+    ''' keeps everything written before a crash. The receive thread and the form's thread both write
+    ''' to it, one line at a time.
     ''' </summary>
     Private Shared MyFile As New System.IO.StreamWriter(Application.StartupPath & System.IO.Path.DirectorySeparatorChar & "log.txt", True)
     Public Shared targetform As Form1
 
     Public Shared Sub WritedebugData(ByVal text As String, ByVal debuglevel As DebugLevel_Enum)
         Debug.Print(Now.ToString & " " & text)
-        MyFile.WriteLine(Now.ToString & " " & text)
-        MyFile.Flush()
+        SyncLock MyFile
+            MyFile.WriteLine(Now.ToString & " " & text)
+            MyFile.Flush()
+        End SyncLock
     End Sub
 
     ''' <summary>

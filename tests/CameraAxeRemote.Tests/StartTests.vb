@@ -26,6 +26,37 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub LogLinesWrittenFromTwoThreadsStayWhole()
+        Dim log As String = IO.Path.Combine(Application.StartupPath, "log.txt")
+        CameraAxe.WritedebugData("log test", CameraAxe.DebugLevel_Enum.always)
+        Dim start As Long = New IO.FileInfo(log).Length
+        Dim failure As Exception = Nothing
+        Dim write As Action(Of String) = Sub(thread)
+                                             Try
+                                                 For i As Integer = 1 To 2000
+                                                     CameraAxe.WritedebugData(thread & " line " & i, CameraAxe.DebugLevel_Enum.always)
+                                                 Next
+                                             Catch ex As Exception
+                                                 failure = ex
+                                             End Try
+                                         End Sub
+        Dim receiver As New Threading.Thread(Sub() write("receive thread"))
+        receiver.Start()
+        write("form thread")
+        receiver.Join()
+        Assert.Null(failure)
+        Dim whole As New HashSet(Of String)
+        Using reader As New IO.StreamReader(New IO.FileStream(log, IO.FileMode.Open, IO.FileAccess.Read, IO.FileShare.ReadWrite))
+            reader.BaseStream.Seek(start, IO.SeekOrigin.Begin)
+            Do Until reader.EndOfStream
+                Dim found As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(reader.ReadLine(), "^[^a-z]+ ((receive|form) thread line [0-9]+)$")
+                If found.Success Then whole.Add(found.Groups(1).Value)
+            Loop
+        End Using
+        Assert.Equal(4000, whole.Count)
+    End Sub
+
+    <Fact>
     Public Sub StartWithoutASavedPortTakesThePortTypedIntoSelectComport()
         Dim answer As New Timer With {.Interval = 200}
         AddHandler answer.Tick, Sub()
