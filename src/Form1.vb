@@ -145,58 +145,63 @@ Public Class Form1
 
     ''' <summary>
     ''' The menu's Texta is the section and each control's Tag is the key. Values are stored scaled
-    ''' by GetRawValue, and checkboxes are stored as 1 or 0. There is no Try here, so a failure in
-    ''' XmlConfig reaches the caller as an exception instead of False.
+    ''' by GetRawValue, and checkboxes are stored as 1 or 0. A file that can't be read or written
+    ''' gives False.
     ''' </summary>
     Private Function Save(ByVal path As String) As Boolean
-        Dim xmlfile As New XmlConfig(path)
-        xmlfile.WriteValue("programsettings", "comport", CameraAxe.ArduinoSettings.comport)
-        xmlfile.WriteValue("programsettings", "arduino_dir", CameraAxe.ArduinoSettings.Arduino_dir)
-        xmlfile.WriteValue("programsettings", "mcu", CameraAxe.ArduinoSettings.Mcu)
-        xmlfile.WriteValue("programsettings", "fclk", CameraAxe.ArduinoSettings.Fclk)
-        xmlfile.WriteValue("programsettings", "maxflashsize", CameraAxe.ArduinoSettings.maxflashsize)
+        Try
+            Dim xmlfile As New XmlConfig(path)
+            xmlfile.WriteValue("programsettings", "comport", CameraAxe.ArduinoSettings.comport)
+            xmlfile.WriteValue("programsettings", "arduino_dir", CameraAxe.ArduinoSettings.Arduino_dir)
+            xmlfile.WriteValue("programsettings", "mcu", CameraAxe.ArduinoSettings.Mcu)
+            xmlfile.WriteValue("programsettings", "fclk", CameraAxe.ArduinoSettings.Fclk)
+            xmlfile.WriteValue("programsettings", "maxflashsize", CameraAxe.ArduinoSettings.maxflashsize)
 
 
-        For Each page As TabPage In MenuTab.TabPages
-            For Each m As Object In page.Controls
-                If m.GetType.BaseType.Equals(GetType(menu_base)) Then
-                    For Each s As Object In DirectCast(m, menu_base).Controls
-                        If s.GetType.Equals(GetType(ValueControl)) Then
-                            Dim myvaluecontrol As ValueControl
-                            myvaluecontrol = DirectCast(s, ValueControl)
-                            xmlfile.WriteValue(DirectCast(m, menu_base).Texta, myvaluecontrol.Tag, GetRawValue(myvaluecontrol.Value, myvaluecontrol.DecimalPresicion))
-                        ElseIf s.GetType.Equals(GetType(TabControl)) Then
-                            For Each tmppage As TabPage In DirectCast(s, TabControl).TabPages
-                                For Each sub_menu As Object In tmppage.Controls
-                                    If sub_menu.GetType.Equals(GetType(ValueControl)) Then
-                                        Dim myvaluecontrol As ValueControl
-                                        myvaluecontrol = DirectCast(sub_menu, ValueControl)
-                                        xmlfile.WriteValue(DirectCast(m, menu_base).Texta, myvaluecontrol.Tag, GetRawValue(myvaluecontrol.Value, myvaluecontrol.DecimalPresicion))
+            For Each page As TabPage In MenuTab.TabPages
+                For Each m As Object In page.Controls
+                    If m.GetType.BaseType.Equals(GetType(menu_base)) Then
+                        For Each s As Object In DirectCast(m, menu_base).Controls
+                            If s.GetType.Equals(GetType(ValueControl)) Then
+                                Dim myvaluecontrol As ValueControl
+                                myvaluecontrol = DirectCast(s, ValueControl)
+                                xmlfile.WriteValue(DirectCast(m, menu_base).Texta, myvaluecontrol.Tag, GetRawValue(myvaluecontrol.Value, myvaluecontrol.DecimalPresicion))
+                            ElseIf s.GetType.Equals(GetType(TabControl)) Then
+                                For Each tmppage As TabPage In DirectCast(s, TabControl).TabPages
+                                    For Each sub_menu As Object In tmppage.Controls
+                                        If sub_menu.GetType.Equals(GetType(ValueControl)) Then
+                                            Dim myvaluecontrol As ValueControl
+                                            myvaluecontrol = DirectCast(sub_menu, ValueControl)
+                                            xmlfile.WriteValue(DirectCast(m, menu_base).Texta, myvaluecontrol.Tag, GetRawValue(myvaluecontrol.Value, myvaluecontrol.DecimalPresicion))
+                                        End If
+                                    Next
+                                Next
+                            ElseIf s.GetType.Equals(GetType(GroupBox)) Then
+                                ' Only checkboxes directly inside a GroupBox are saved.
+                                For Each mysub In DirectCast(s, GroupBox).Controls
+                                    If mysub.GetType.Equals(GetType(CheckBox)) Then
+                                        Dim mychcheckbox As CheckBox = DirectCast(mysub, CheckBox)
+                                        Dim value As Integer = 0
+                                        If mychcheckbox.Checked Then
+                                            value = 1
+                                        End If
+                                        xmlfile.WriteValue(DirectCast(m, menu_base).Texta, mychcheckbox.Tag, value)
                                     End If
                                 Next
-                            Next
-                        ElseIf s.GetType.Equals(GetType(GroupBox)) Then
-                            ' Only checkboxes directly inside a GroupBox are saved.
-                            For Each mysub In DirectCast(s, GroupBox).Controls
-                                If mysub.GetType.Equals(GetType(CheckBox)) Then
-                                    Dim mychcheckbox As CheckBox = DirectCast(mysub, CheckBox)
-                                    Dim value As Integer = 0
-                                    If mychcheckbox.Checked Then
-                                        value = 1
-                                    End If
-                                    xmlfile.WriteValue(DirectCast(m, menu_base).Texta, mychcheckbox.Tag, value)
-                                End If
-                            Next
 
-                        End If
-                    Next
-                End If
+                            End If
+                        Next
+                    End If
+                Next
             Next
-        Next
-        CameraAxe.WritedebugData("done", CameraAxe.DebugLevel_Enum.always)
-        xmlfile.SaveToFile(path)
+            CameraAxe.WritedebugData("done", CameraAxe.DebugLevel_Enum.always)
+            xmlfile.SaveToFile(path)
 
-        Return True
+            Return True
+        Catch ex As Exception
+            CameraAxe.WritedebugData("error save " & ex.ToString, CameraAxe.DebugLevel_Enum.failure)
+            Return False
+        End Try
     End Function
 
 

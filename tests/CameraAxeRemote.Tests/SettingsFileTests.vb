@@ -11,6 +11,7 @@ Public Class SettingsFileTests
             MenuOf(Of menu_valve)(form).ValueControl5.Value = "7"
             MenuOf(Of menu_settings)(form).CheckBox3.Checked = True
             Assert.True(CallPrivate(form, "Save", file))
+            Assert.False(CallPrivate(form, "Save", Path.GetTempPath()))
         End Sub, "/dev/ttyNoCameraAxe")
         Dim saved As New XmlConfig(file)
         Assert.Equal("25", saved.ReadString("Gravity", "EEPROM_GRAVITY_SENSOR_DISTANCE", Nothing))
