@@ -794,7 +794,7 @@ Public Class CameraAxe
             datas &= " -carduino -P" & Settings.comport
             ' -D keeps avrdude from erasing the whole chip before writing flash.
             datas &= " -b57600 -D"
-            datas &= " -Uflash:w:" & Settings.builddir & "/" & Settings.tempname & ".hex:i"
+            datas &= " -Uflash:w:""" & Settings.builddir & "/" & Settings.tempname & ".hex"":i"
             Dim myreader As New Stopwatch
             myreader.Start()
             If RunCMD(AvrDude, datas) = 0 Then
@@ -888,9 +888,8 @@ Public Class CameraAxe
                 Tabbracket_Before = Tabbracket
                 shortline = GetShortedLine(tempdata(line_number))
 
-                ' Braces are counted before the depth test below. A signature with its { on the
-                ' same line leaves the depth at 1 and is not collected. Only signatures whose
-                ' opening brace is on a later line become prototypes.
+                ' Braces are counted here, and the depth test below uses the depth before this
+                ' line, so a signature with its { on the same line is collected without the {.
                 For Each x As Char In shortline
                     Select Case x
                         Case "{"
@@ -901,7 +900,7 @@ Public Class CameraAxe
                 Next
 
 
-                If Tabbracket = 0 Then
+                If Tabbracket_Before = 0 Then
                     If shortline.StartsWith("void") Or
                    shortline.StartsWith("boolean") Or
                    shortline.StartsWith("unsigned") Or
@@ -909,6 +908,7 @@ Public Class CameraAxe
                    shortline.StartsWith("int") Or
                    shortline.StartsWith("char") Then
                         If shortline.IndexOf("(") > -1 Then
+                            shortline = shortline.TrimEnd("{"c, " "c, vbTab)
 
                             ' A signature spread over several lines is joined with spaces until a
                             ' line ends with ).
@@ -1006,7 +1006,7 @@ Public Class CameraAxe
             ' flash.
             If System.IO.File.Exists(Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".hex") = False Then Return Integer.MaxValue
             Dim data As String = ""
-            RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-size", Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".hex", data)
+            RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-size", """" & Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".hex""", data)
             Dim lines() As String = data.Split(vbCrLf)
             ' The second line of avr-size output holds the numbers under its header row.
             Dim parts() As String = lines(1).Trim.Split(" ", 10, StringSplitOptions.RemoveEmptyEntries)
@@ -1022,9 +1022,9 @@ Public Class CameraAxe
 
         ''' <summary>
         ''' Picks the tool from the file extensions. .c or .cpp to .o compiles, and anything to .elf
-        ''' links, where infilename may be a space-separated list. .elf to .epp extracts the EEPROM
-        ''' section, and .elf to .hex extracts the rest. Returns 0 on success, -100 when the tool
-        ''' fails and -1 for any other extension pair.
+        ''' links, where infilename may be a space-separated list of quoted paths. .elf to .epp
+        ''' extracts the EEPROM section, and .elf to .hex extracts the rest. Returns 0 on success,
+        ''' -100 when the tool fails and -1 for any other extension pair.
         ''' </summary>
         Private Function avrbuild(ByVal infilename As String, ByVal outfilename As String) As Integer
             Dim datas As String = ""
@@ -1073,21 +1073,21 @@ Public Class CameraAxe
                 ' functions and data.
                 params &= " -Os -Wl,--gc-sections"
                 params &= " -mmcu=" & Settings.mcu
-                params &= " -o" & outfilename
+                params &= " -o""" & outfilename & """"
                 params &= " " & infilename
-                params &= " -L" & Settings.builddir & " -lm"
+                params &= " -L""" & Settings.builddir & """ -lm"
 
                 Return RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-gcc", params)
 
             ElseIf outfilename.EndsWith(".epp") Then
                 Dim params As String = ""
                 params = " -O ihex -j .eeprom --set-section-flags=.eeprom=alloc,load --no-change-warnings --change-section-lma .eeprom=0 "
-                params &= infilename & " " & outfilename
+                params &= """" & infilename & """ """ & outfilename & """"
                 Return RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-objcopy", params)
             ElseIf outfilename.EndsWith(".hex") Then
                 Dim params As String = ""
                 params = " -O ihex -R .eeprom "
-                params &= infilename & " " & outfilename
+                params &= """" & infilename & """ """ & outfilename & """"
                 Return RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-objcopy", params)
             End If
             Return -1
@@ -1103,8 +1103,8 @@ Public Class CameraAxe
             Dim datas As String = ""
             ' r replaces a member of the same name, c creates the archive if needed and s writes
             ' the index. core.a is extended one file per call and is not deleted between builds.
-            datas &= " rcs " & outfilename
-            datas &= " " & infilename
+            datas &= " rcs """ & outfilename & """"
+            datas &= " """ & infilename & """"
 
             Return RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-ar", datas) <> 0
         End Function
@@ -1118,27 +1118,27 @@ Public Class CameraAxe
             Dim result As Integer = avrbuild(Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname, Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o"
+            lastfilename &= """" & Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o"""
 
             logdata &= "build 2 file" & vbCrLf
             result = avrbuild(Settings.arduino_dir & "/libraries/EEPROM/EEPROM.cpp", Settings.builddir & "/EEPROM/EEPROM.cpp.o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= " " & Settings.builddir & "/EEPROM/EEPROM.cpp.o"
+            lastfilename &= " """ & Settings.builddir & "/EEPROM/EEPROM.cpp.o"""
 
             logdata &= "build 3 file" & vbCrLf
 
             result = avrbuild(Settings.arduino_dir & "/libraries/DogmCA/DogmCA.cpp", Settings.builddir & "/DogmCA/DogmCA.cpp.o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= " " & Settings.builddir & "/DogmCA/DogmCA.cpp.o"
+            lastfilename &= " """ & Settings.builddir & "/DogmCA/DogmCA.cpp.o"""
 
             logdata &= "build dogmca utility" & vbCrLf
             For Each File As String In System.IO.Directory.GetFiles(Settings.arduino_dir & "/libraries/DogmCA/utility", "*.c")
                 Dim myfile As New System.IO.FileInfo(File)
                 result = avrbuild(myfile.FullName, Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o")
                 If result < 0 Then GoTo error_compiling
-                lastfilename &= " " & Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o"
+                lastfilename &= " """ & Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o"""
             Next
 
             logdata &= "compile core" & vbCrLf
@@ -1174,7 +1174,7 @@ Public Class CameraAxe
 
             ' core.a comes last because the linker only takes archive members that objects named
             ' before it need.
-            lastfilename &= " " & Settings.builddir & System.IO.Path.DirectorySeparatorChar & "core.a"
+            lastfilename &= " """ & Settings.builddir & System.IO.Path.DirectorySeparatorChar & "core.a"""
 
             logdata &= "elfing" & vbCrLf
 

@@ -36,7 +36,7 @@ Public Class FirmwareTests
     End Sub
 
     <Fact>
-    Public Sub TranslateInoSwitchesUseLinesAndDeclaresFunctionsWhoseBraceIsOnALaterLine()
+    Public Sub TranslateInoSwitchesUseLinesAndDeclaresFunctions()
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString())
         Directory.CreateDirectory(folder)
         File.WriteAllLines(Path.Combine(folder, "sketch.ino"), {
@@ -54,8 +54,27 @@ Public Class FirmwareTests
 
         Dim written As New List(Of String)(File.ReadAllLines(Path.Combine(folder, "sketch.cpp")))
         Directory.Delete(folder, True)
-        Assert.Equal({"//#define USE_ADVANCEDMENU", "#define USE_VALVEMENU", "#include <EEPROM.h>", "#include ""Arduino.h""", "int later(int x);", "void split(int a, int b);"}, written.GetRange(1, 6))
-        Assert.DoesNotContain(written, Function(line) line.StartsWith("void sameLine") AndAlso line.EndsWith(";"))
+        Assert.Equal({"//#define USE_ADVANCEDMENU", "#define USE_VALVEMENU", "#include <EEPROM.h>", "#include ""Arduino.h""", "int later(int x);", "void split(int a, int b);", "void sameLine();"}, written.GetRange(1, 7))
+    End Sub
+
+    <Fact>
+    Public Sub CompileAndUploadWorkInAFolderWithASpace()
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & " build")
+        Dim arduino As New CameraAxe.Arduino
+        arduino.Settings.arduino_dir = ArduinoFolder
+        arduino.Settings.sourcedir = Path.GetFullPath(Path.Combine(BoxStandIn.StubsBin(), "..", "cameraAxe"))
+        arduino.Settings.builddir = folder
+        arduino.Settings.tempname = "cameraAxe.cpp"
+        arduino.Settings.mcu = "atmega328p"
+        arduino.Settings.fclk = "16000000L"
+        arduino.Settings.maxflashsize = 30720
+        arduino.Settings.uselist = New List(Of CameraAxe.Arduino.UseList)
+        Using box As New BoxStandIn()
+            arduino.Settings.comport = box.Port
+            Assert.True(arduino.Compile())
+            Assert.True(arduino.Upload())
+        End Using
+        Directory.Delete(folder, True)
     End Sub
 
     <Fact>
