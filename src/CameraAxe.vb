@@ -529,9 +529,10 @@ Public Class CameraAxe
     Private Shared Sub RXData()
         While Not Stopthread
             Try
-                ' ReadTimeout is 5000 ms, so with no traffic this throws every 5 s. ReadByte on a
-                ' closed port also throws. The empty Catch swallows both, and the loop then
-                ' rechecks Stopthread.
+                ' ReadTimeout is 5000 ms, so with no traffic this throws every 5 s, and the partial
+                ' line is kept. ReadByte on a closed or unplugged port also throws, as does a line
+                ' that arrives before the address table exists: the partial line is dropped and
+                ' the thread waits a little before the loop rechecks Stopthread.
                 Dim Data As Byte = myComPort.ReadByte
 
                 If Data = 13 Then 'CR, end of line marker
@@ -572,7 +573,10 @@ Public Class CameraAxe
                     RS232Buffer &= Chr(Data)
                 End If
                 Thread.Sleep(0)
+            Catch ex As TimeoutException
             Catch ex As Exception
+                RS232Buffer = ""
+                Thread.Sleep(100)
             End Try
         End While
         ' Resetting the flag tells close() that the thread has finished; close() waits for this.
@@ -773,6 +777,7 @@ Public Class CameraAxe
             Public use As Boolean
         End Structure
         Private cmdtext As String = ""
+        Private ReadOnly cmdtextLock As New Object
 
         Public Function Upload() As Boolean
             Dim size As Integer = GetFlashSize()
@@ -1008,8 +1013,10 @@ Public Class CameraAxe
             Dim data As String = ""
             RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-size", """" & Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".hex""", data)
             Dim lines() As String = data.Split(vbCrLf)
+            If lines.Length < 2 Then Return Integer.MaxValue
             ' The second line of avr-size output holds the numbers under its header row.
             Dim parts() As String = lines(1).Trim.Split(" ", 10, StringSplitOptions.RemoveEmptyEntries)
+            If parts.Length < 2 Then Return Integer.MaxValue
 
             If IsNumeric(parts(1)) And IsNumeric(parts(0)) Then
                 ' The first two columns are joined as text, not added. Example: 0 and 12345 give
@@ -1246,9 +1253,11 @@ error_compiling:
         End Function
         Private Sub proc_DataReceived(ByVal sender As Object, ByVal e As DataReceivedEventArgs)
             ' Called on thread-pool threads for both streams, so stdout and stderr lines
-            ' interleave in cmdtext. The end of a stream (Data Nothing) adds no line, so it
-            ' cannot come before avr-size's two lines that GetFlashSize reads.
-            If e.Data IsNot Nothing Then cmdtext &= e.Data & vbCrLf
+            ' interleave in cmdtext, one whole line at a time. The end of a stream (Data Nothing)
+            ' adds no line, so it cannot come before avr-size's two lines that GetFlashSize reads.
+            SyncLock cmdtextLock
+                If e.Data IsNot Nothing Then cmdtext &= e.Data & vbCrLf
+            End SyncLock
         End Sub
 
         Private Function GetShortedLine(ByVal programline As String) As String

@@ -280,7 +280,7 @@ Public Class Form1
 
             Dim sectionnames = datas.GetSectionNames("")
             For Each sectionname In sectionnames
-                If Not sectionname = "programmsettings" Then
+                If Not sectionname = "programsettings" Then
                     For Each value In datas.GetSectionNames(sectionname)
                         If Not value = "" Then
                             SetControlValue(value, datas.ReadString(sectionname, value, Nothing))
@@ -374,6 +374,10 @@ Public Class Form1
 
     Private Sub BackgroundWorker1_RunWorkerCompleted(ByVal sender As Object, ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) Handles BackgroundWorker1.RunWorkerCompleted
         ProgressBar1.Visible = False
+        If e.Error IsNot Nothing Then
+            MsgBox("sending settings failed")
+            CameraAxe.WritedebugData("sending settings failed " & e.Error.ToString, CameraAxe.DebugLevel_Enum.failure)
+        End If
         ' This restores the online state that SendData switched off.
         CameraAxe.SetOnline(True)
     End Sub
