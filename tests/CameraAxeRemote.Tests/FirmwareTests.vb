@@ -3,12 +3,13 @@ Imports System.IO
 Public Class FirmwareTests
 
     Private Shared ReadOnly ArduinoFolder As String = Path.GetFullPath(Path.Combine(BoxStandIn.StubsBin(), "..", "arduino"))
+    Private Shared ReadOnly StandInSketchFolder As String = Path.GetFullPath(Path.Combine(BoxStandIn.StubsBin(), "..", "cameraAxe"))
 
     <Fact>
     Public Sub SendMenusBuildsUploadsAndReconnects()
         Dim sketchFolder As String = Path.Combine(Application.StartupPath, "cameraAxe")
         Directory.CreateDirectory(sketchFolder)
-        File.Copy(Path.Combine(BoxStandIn.StubsBin(), "..", "cameraAxe", "cameraAxe.ino"), Path.Combine(sketchFolder, "cameraAxe.ino"), True)
+        File.Copy(Path.Combine(StandInSketchFolder, "cameraAxe.ino"), Path.Combine(sketchFolder, "cameraAxe.ino"), True)
         File.Delete("compile.txt")
         Using box As New BoxStandIn(), dialogs As New DialogCloser()
             WithForm(Sub(form)
@@ -62,7 +63,7 @@ Public Class FirmwareTests
         Dim folder As String = Path.Combine(Path.GetTempPath(), Guid.NewGuid().ToString() & " build")
         Dim arduino As New CameraAxe.Arduino
         arduino.Settings.arduino_dir = ArduinoFolder
-        arduino.Settings.sourcedir = Path.GetFullPath(Path.Combine(BoxStandIn.StubsBin(), "..", "cameraAxe"))
+        arduino.Settings.sourcedir = StandInSketchFolder
         arduino.Settings.builddir = folder
         arduino.Settings.tempname = "cameraAxe.cpp"
         arduino.Settings.mcu = "atmega328p"
