@@ -84,8 +84,7 @@ Public Class menu_advanced
         For Each control1 As Object In sender.Parent.Controls
             ' This is an exact type match, so a class derived from ValueControl would be skipped.
             ' Labels and the button are never included.
-            If control1.GetType.Equals(GetType(ValueControl)) Or _
-                control1.GetType.Equals(GetType(ValueControl)) Then
+            If control1.GetType.Equals(GetType(ValueControl)) Then
                 settings_advanced.Add(control1)
             End If
         Next

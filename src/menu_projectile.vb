@@ -1,7 +1,7 @@
 Public Class menu_projectile
     Inherits CameraAxeRemote.menu_base
 
-    Private Sub menu_settings_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
+    Private Sub menu_projectile_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load
         With ValueControl10
             .Items.Add(New ValueControl.ComboBoxItem("Inch", "0"))
             .Items.Add(New ValueControl.ComboBoxItem("Cm", "1"))

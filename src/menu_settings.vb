@@ -71,7 +71,7 @@ Public Class menu_settings
         ' Only ValueControls that are direct children of the clicked button's parent are
         ' collected. Controls nested in GroupBox1 are not included.
         For Each ctrl In sender.Parent.Controls
-            If ctrl.GetType().Equals(GetType(ValueControl)) Or ctrl.GetType.Equals(GetType(ValueControl)) Then
+            If ctrl.GetType().Equals(GetType(ValueControl)) Then
                 controllst.Add(ctrl)
             End If
         Next

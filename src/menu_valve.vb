@@ -20,13 +20,13 @@ Public Class menu_valve
         ' Walks the button's parent, so top-level values are sent whatever the valve count.
         For Each oControl As Object In sender.Parent.Controls
             Dim xType As Type = oControl.GetType()
-            If xType.Equals(GetType(ValueControl)) Or xType.Equals(GetType(ValueControl)) Then
+            If xType.Equals(GetType(ValueControl)) Then
                 vLaba.Add(oControl)
             ElseIf xType.Equals(GetType(TabControl)) Then
                 For Each otab In oControl.TabPages
                     For Each oValueControl In otab.controls
                         Dim xType2 As Type = oValueControl.GetType()
-                        If xType2.Equals(GetType(ValueControl)) Or xType2.Equals(GetType(ValueControl)) Then
+                        If xType2.Equals(GetType(ValueControl)) Then
                             vLaba.Add(oValueControl)
                         End If
 
