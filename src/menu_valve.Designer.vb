@@ -25,12 +25,12 @@ Partial Class menu_valve
         Me.ValueControl19 = New CameraAxeRemote.ValueControl
         Me.TabControl1 = New System.Windows.Forms.TabControl
         Me.TabPage1 = New System.Windows.Forms.TabPage
-        Me.Laba5 = New CameraAxeRemote.ValueControl
-        Me.Laba6 = New CameraAxeRemote.ValueControl
-        Me.Laba3 = New CameraAxeRemote.ValueControl
-        Me.Laba4 = New CameraAxeRemote.ValueControl
-        Me.Laba2 = New CameraAxeRemote.ValueControl
-        Me.Laba1 = New CameraAxeRemote.ValueControl
+        Me.ValueControl26 = New CameraAxeRemote.ValueControl
+        Me.ValueControl27 = New CameraAxeRemote.ValueControl
+        Me.ValueControl24 = New CameraAxeRemote.ValueControl
+        Me.ValueControl25 = New CameraAxeRemote.ValueControl
+        Me.ValueControl23 = New CameraAxeRemote.ValueControl
+        Me.ValueControl22 = New CameraAxeRemote.ValueControl
         Me.TabPage2 = New System.Windows.Forms.TabPage
         Me.ValueControl1 = New CameraAxeRemote.ValueControl
         Me.ValueControl2 = New CameraAxeRemote.ValueControl
@@ -55,11 +55,11 @@ Partial Class menu_valve
         Me.ValueControl17 = New CameraAxeRemote.ValueControl
         Me.ValueControl18 = New CameraAxeRemote.ValueControl
         Me.Button1 = New System.Windows.Forms.Button
-        Me.Laba11 = New CameraAxeRemote.ValueControl
-        Me.Laba10 = New CameraAxeRemote.ValueControl
-        Me.Laba7 = New CameraAxeRemote.ValueControl
-        Me.Laba9 = New CameraAxeRemote.ValueControl
-        Me.Laba8 = New CameraAxeRemote.ValueControl
+        Me.ValueControl32 = New CameraAxeRemote.ValueControl
+        Me.ValueControl31 = New CameraAxeRemote.ValueControl
+        Me.ValueControl28 = New CameraAxeRemote.ValueControl
+        Me.ValueControl30 = New CameraAxeRemote.ValueControl
+        Me.ValueControl29 = New CameraAxeRemote.ValueControl
         Me.TabControl1.SuspendLayout()
         Me.TabPage1.SuspendLayout()
         Me.TabPage2.SuspendLayout()
@@ -92,12 +92,12 @@ Partial Class menu_valve
         '
         'TabPage1
         '
-        Me.TabPage1.Controls.Add(Me.Laba5)
-        Me.TabPage1.Controls.Add(Me.Laba6)
-        Me.TabPage1.Controls.Add(Me.Laba3)
-        Me.TabPage1.Controls.Add(Me.Laba4)
-        Me.TabPage1.Controls.Add(Me.Laba2)
-        Me.TabPage1.Controls.Add(Me.Laba1)
+        Me.TabPage1.Controls.Add(Me.ValueControl26)
+        Me.TabPage1.Controls.Add(Me.ValueControl27)
+        Me.TabPage1.Controls.Add(Me.ValueControl24)
+        Me.TabPage1.Controls.Add(Me.ValueControl25)
+        Me.TabPage1.Controls.Add(Me.ValueControl23)
+        Me.TabPage1.Controls.Add(Me.ValueControl22)
         Me.TabPage1.Location = New System.Drawing.Point(4, 22)
         Me.TabPage1.Name = "TabPage1"
         Me.TabPage1.Padding = New System.Windows.Forms.Padding(3)
@@ -106,71 +106,71 @@ Partial Class menu_valve
         Me.TabPage1.Text = "Valve 1"
         Me.TabPage1.UseVisualStyleBackColor = True
         '
-        'Laba5
+        'ValueControl26
         '
-        Me.Laba5.DecimalPresicion = 0
-        Me.Laba5.Description = "Drop3 Size"
-        Me.Laba5.Location = New System.Drawing.Point(6, 138)
-        Me.Laba5.Name = "Laba5"
-        Me.Laba5.Size = New System.Drawing.Size(165, 23)
-        Me.Laba5.TabIndex = 22
-        Me.Laba5.Tag = "EEPROM_VALVE_V1_DROP3_SIZE"
-        Me.Laba5.Value = "0"
+        Me.ValueControl26.DecimalPresicion = 0
+        Me.ValueControl26.Description = "Drop3 Size"
+        Me.ValueControl26.Location = New System.Drawing.Point(6, 138)
+        Me.ValueControl26.Name = "ValueControl26"
+        Me.ValueControl26.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl26.TabIndex = 22
+        Me.ValueControl26.Tag = "EEPROM_VALVE_V1_DROP3_SIZE"
+        Me.ValueControl26.Value = "0"
         '
-        'Laba6
+        'ValueControl27
         '
-        Me.Laba6.DecimalPresicion = 0
-        Me.Laba6.Description = "Drop3 Delay"
-        Me.Laba6.Location = New System.Drawing.Point(6, 116)
-        Me.Laba6.Name = "Laba6"
-        Me.Laba6.Size = New System.Drawing.Size(165, 23)
-        Me.Laba6.TabIndex = 21
-        Me.Laba6.Tag = "EEPROM_VALVE_V1_DROP3_DELAY"
-        Me.Laba6.Value = "0"
+        Me.ValueControl27.DecimalPresicion = 0
+        Me.ValueControl27.Description = "Drop3 Delay"
+        Me.ValueControl27.Location = New System.Drawing.Point(6, 116)
+        Me.ValueControl27.Name = "ValueControl27"
+        Me.ValueControl27.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl27.TabIndex = 21
+        Me.ValueControl27.Tag = "EEPROM_VALVE_V1_DROP3_DELAY"
+        Me.ValueControl27.Value = "0"
         '
-        'Laba3
+        'ValueControl24
         '
-        Me.Laba3.DecimalPresicion = 0
-        Me.Laba3.Description = "Drop2 Size"
-        Me.Laba3.Location = New System.Drawing.Point(6, 83)
-        Me.Laba3.Name = "Laba3"
-        Me.Laba3.Size = New System.Drawing.Size(165, 23)
-        Me.Laba3.TabIndex = 20
-        Me.Laba3.Tag = "EEPROM_VALVE_V1_DROP2_SIZE"
-        Me.Laba3.Value = "0"
+        Me.ValueControl24.DecimalPresicion = 0
+        Me.ValueControl24.Description = "Drop2 Size"
+        Me.ValueControl24.Location = New System.Drawing.Point(6, 83)
+        Me.ValueControl24.Name = "ValueControl24"
+        Me.ValueControl24.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl24.TabIndex = 20
+        Me.ValueControl24.Tag = "EEPROM_VALVE_V1_DROP2_SIZE"
+        Me.ValueControl24.Value = "0"
         '
-        'Laba4
+        'ValueControl25
         '
-        Me.Laba4.DecimalPresicion = 0
-        Me.Laba4.Description = "Drop2 Delay"
-        Me.Laba4.Location = New System.Drawing.Point(6, 61)
-        Me.Laba4.Name = "Laba4"
-        Me.Laba4.Size = New System.Drawing.Size(165, 23)
-        Me.Laba4.TabIndex = 19
-        Me.Laba4.Tag = "EEPROM_VALVE_V1_DROP2_DELAY"
-        Me.Laba4.Value = "0"
+        Me.ValueControl25.DecimalPresicion = 0
+        Me.ValueControl25.Description = "Drop2 Delay"
+        Me.ValueControl25.Location = New System.Drawing.Point(6, 61)
+        Me.ValueControl25.Name = "ValueControl25"
+        Me.ValueControl25.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl25.TabIndex = 19
+        Me.ValueControl25.Tag = "EEPROM_VALVE_V1_DROP2_DELAY"
+        Me.ValueControl25.Value = "0"
         '
-        'Laba2
+        'ValueControl23
         '
-        Me.Laba2.DecimalPresicion = 0
-        Me.Laba2.Description = "Drop1 Size"
-        Me.Laba2.Location = New System.Drawing.Point(6, 28)
-        Me.Laba2.Name = "Laba2"
-        Me.Laba2.Size = New System.Drawing.Size(165, 23)
-        Me.Laba2.TabIndex = 18
-        Me.Laba2.Tag = "EEPROM_VALVE_V1_DROP1_SIZE"
-        Me.Laba2.Value = "4"
+        Me.ValueControl23.DecimalPresicion = 0
+        Me.ValueControl23.Description = "Drop1 Size"
+        Me.ValueControl23.Location = New System.Drawing.Point(6, 28)
+        Me.ValueControl23.Name = "ValueControl23"
+        Me.ValueControl23.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl23.TabIndex = 18
+        Me.ValueControl23.Tag = "EEPROM_VALVE_V1_DROP1_SIZE"
+        Me.ValueControl23.Value = "4"
         '
-        'Laba1
+        'ValueControl22
         '
-        Me.Laba1.DecimalPresicion = 0
-        Me.Laba1.Description = "Drop1 Delay"
-        Me.Laba1.Location = New System.Drawing.Point(6, 6)
-        Me.Laba1.Name = "Laba1"
-        Me.Laba1.Size = New System.Drawing.Size(165, 23)
-        Me.Laba1.TabIndex = 17
-        Me.Laba1.Tag = "EEPROM_VALVE_V1_DROP1_DELAY"
-        Me.Laba1.Value = "0"
+        Me.ValueControl22.DecimalPresicion = 0
+        Me.ValueControl22.Description = "Drop1 Delay"
+        Me.ValueControl22.Location = New System.Drawing.Point(6, 6)
+        Me.ValueControl22.Name = "ValueControl22"
+        Me.ValueControl22.Size = New System.Drawing.Size(165, 23)
+        Me.ValueControl22.TabIndex = 17
+        Me.ValueControl22.Tag = "EEPROM_VALVE_V1_DROP1_DELAY"
+        Me.ValueControl22.Value = "0"
         '
         'TabPage2
         '
@@ -427,60 +427,60 @@ Partial Class menu_valve
         Me.Button1.Text = "send settings"
         Me.Button1.UseVisualStyleBackColor = True
         '
-        'Laba11
+        'ValueControl32
         '
-        Me.Laba11.DecimalPresicion = 0
-        Me.Laba11.Description = "repeats"
-        Me.Laba11.Location = New System.Drawing.Point(344, 160)
-        Me.Laba11.Name = "Laba11"
-        Me.Laba11.Size = New System.Drawing.Size(221, 23)
-        Me.Laba11.TabIndex = 35
-        Me.Laba11.Tag = "EEPROM_VALVE_REPEAT_SHOTS"
-        Me.Laba11.Value = "0"
+        Me.ValueControl32.DecimalPresicion = 0
+        Me.ValueControl32.Description = "repeats"
+        Me.ValueControl32.Location = New System.Drawing.Point(344, 160)
+        Me.ValueControl32.Name = "ValueControl32"
+        Me.ValueControl32.Size = New System.Drawing.Size(221, 23)
+        Me.ValueControl32.TabIndex = 35
+        Me.ValueControl32.Tag = "EEPROM_VALVE_REPEAT_SHOTS"
+        Me.ValueControl32.Value = "0"
         '
-        'Laba10
+        'ValueControl31
         '
-        Me.Laba10.DecimalPresicion = 0
-        Me.Laba10.Description = "sec between shot"
-        Me.Laba10.Location = New System.Drawing.Point(344, 131)
-        Me.Laba10.Name = "Laba10"
-        Me.Laba10.Size = New System.Drawing.Size(221, 23)
-        Me.Laba10.TabIndex = 34
-        Me.Laba10.Tag = "EEPROM_VALVE_SEC_BETWEEN_SHOTS"
-        Me.Laba10.Value = "0"
+        Me.ValueControl31.DecimalPresicion = 0
+        Me.ValueControl31.Description = "sec between shot"
+        Me.ValueControl31.Location = New System.Drawing.Point(344, 131)
+        Me.ValueControl31.Name = "ValueControl31"
+        Me.ValueControl31.Size = New System.Drawing.Size(221, 23)
+        Me.ValueControl31.TabIndex = 34
+        Me.ValueControl31.Tag = "EEPROM_VALVE_SEC_BETWEEN_SHOTS"
+        Me.ValueControl31.Value = "0"
         '
-        'Laba7
+        'ValueControl28
         '
-        Me.Laba7.DecimalPresicion = 0
-        Me.Laba7.Description = "Flash Delay"
-        Me.Laba7.Location = New System.Drawing.Point(344, 44)
-        Me.Laba7.Name = "Laba7"
-        Me.Laba7.Size = New System.Drawing.Size(221, 23)
-        Me.Laba7.TabIndex = 31
-        Me.Laba7.Tag = "EEPROM_VALVE_FLASH_DELAY"
-        Me.Laba7.Value = "200"
+        Me.ValueControl28.DecimalPresicion = 0
+        Me.ValueControl28.Description = "Flash Delay"
+        Me.ValueControl28.Location = New System.Drawing.Point(344, 44)
+        Me.ValueControl28.Name = "ValueControl28"
+        Me.ValueControl28.Size = New System.Drawing.Size(221, 23)
+        Me.ValueControl28.TabIndex = 31
+        Me.ValueControl28.Tag = "EEPROM_VALVE_FLASH_DELAY"
+        Me.ValueControl28.Value = "200"
         '
-        'Laba9
+        'ValueControl30
         '
-        Me.Laba9.DecimalPresicion = 0
-        Me.Laba9.Description = "Number of Shots"
-        Me.Laba9.Location = New System.Drawing.Point(344, 102)
-        Me.Laba9.Name = "Laba9"
-        Me.Laba9.Size = New System.Drawing.Size(221, 23)
-        Me.Laba9.TabIndex = 33
-        Me.Laba9.Tag = "EEPROM_VALVE_NUM_SHOTS"
-        Me.Laba9.Value = "0"
+        Me.ValueControl30.DecimalPresicion = 0
+        Me.ValueControl30.Description = "Number of Shots"
+        Me.ValueControl30.Location = New System.Drawing.Point(344, 102)
+        Me.ValueControl30.Name = "ValueControl30"
+        Me.ValueControl30.Size = New System.Drawing.Size(221, 23)
+        Me.ValueControl30.TabIndex = 33
+        Me.ValueControl30.Tag = "EEPROM_VALVE_NUM_SHOTS"
+        Me.ValueControl30.Value = "0"
         '
-        'Laba8
+        'ValueControl29
         '
-        Me.Laba8.DecimalPresicion = 0
-        Me.Laba8.Description = "Flash Delay Auto Inc"
-        Me.Laba8.Location = New System.Drawing.Point(344, 73)
-        Me.Laba8.Name = "Laba8"
-        Me.Laba8.Size = New System.Drawing.Size(221, 23)
-        Me.Laba8.TabIndex = 32
-        Me.Laba8.Tag = "EEPROM_VALVE_FLASH_INCREMENT"
-        Me.Laba8.Value = "0"
+        Me.ValueControl29.DecimalPresicion = 0
+        Me.ValueControl29.Description = "Flash Delay Auto Inc"
+        Me.ValueControl29.Location = New System.Drawing.Point(344, 73)
+        Me.ValueControl29.Name = "ValueControl29"
+        Me.ValueControl29.Size = New System.Drawing.Size(221, 23)
+        Me.ValueControl29.TabIndex = 32
+        Me.ValueControl29.Tag = "EEPROM_VALVE_FLASH_INCREMENT"
+        Me.ValueControl29.Value = "0"
         '
         'ValueControl3
         '
@@ -513,11 +513,11 @@ Partial Class menu_valve
         Me.Controls.Add(Me.ValueControl19)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.Button1)
-        Me.Controls.Add(Me.Laba11)
-        Me.Controls.Add(Me.Laba10)
-        Me.Controls.Add(Me.Laba7)
-        Me.Controls.Add(Me.Laba9)
-        Me.Controls.Add(Me.Laba8)
+        Me.Controls.Add(Me.ValueControl32)
+        Me.Controls.Add(Me.ValueControl31)
+        Me.Controls.Add(Me.ValueControl28)
+        Me.Controls.Add(Me.ValueControl30)
+        Me.Controls.Add(Me.ValueControl29)
         Me.Name = "menu_valve"
         Me.Size = New System.Drawing.Size(621, 294)
         Me.Tag = "MENU_VALVE"
@@ -533,12 +533,12 @@ Partial Class menu_valve
     Friend WithEvents ValueControl19 As CameraAxeRemote.ValueControl
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPage1 As System.Windows.Forms.TabPage
-    Friend WithEvents Laba5 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba6 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba3 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba4 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba2 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba1 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl26 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl27 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl24 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl25 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl23 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl22 As CameraAxeRemote.ValueControl
     Friend WithEvents TabPage2 As System.Windows.Forms.TabPage
     Friend WithEvents ValueControl1 As CameraAxeRemote.ValueControl
     Friend WithEvents ValueControl2 As CameraAxeRemote.ValueControl
@@ -563,10 +563,10 @@ Partial Class menu_valve
     Friend WithEvents ValueControl17 As CameraAxeRemote.ValueControl
     Friend WithEvents ValueControl18 As CameraAxeRemote.ValueControl
     Friend WithEvents Button1 As System.Windows.Forms.Button
-    Friend WithEvents Laba11 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba10 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba7 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba9 As CameraAxeRemote.ValueControl
-    Friend WithEvents Laba8 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl32 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl31 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl28 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl30 As CameraAxeRemote.ValueControl
+    Friend WithEvents ValueControl29 As CameraAxeRemote.ValueControl
 
 End Class

@@ -16,18 +16,18 @@ Public Class menu_valve
     End Sub
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
-        Dim vLaba As New List(Of Object)
+        Dim settings_valve As New List(Of Object)
         ' Walks the button's parent, so top-level values are sent whatever the valve count.
         For Each oControl As Object In sender.Parent.Controls
             Dim xType As Type = oControl.GetType()
             If xType.Equals(GetType(ValueControl)) Then
-                vLaba.Add(oControl)
+                settings_valve.Add(oControl)
             ElseIf xType.Equals(GetType(TabControl)) Then
                 For Each otab In oControl.TabPages
                     For Each oValueControl In otab.controls
                         Dim xType2 As Type = oValueControl.GetType()
                         If xType2.Equals(GetType(ValueControl)) Then
-                            vLaba.Add(oValueControl)
+                            settings_valve.Add(oValueControl)
                         End If
 
                     Next
@@ -38,8 +38,8 @@ Public Class menu_valve
                 Next
             End If
         Next
-        Me.Send(sender, vLaba)
-        vLaba.Clear()
+        Me.Send(sender, settings_valve)
+        settings_valve.Clear()
     End Sub
 
     Public Overrides Sub SetOnline(ByVal online As Boolean)
