@@ -171,8 +171,8 @@ Public Class CameraAxe
         Public MENU_DONGLE As Integer = -1
         Public MENU_GENERAL_SETTINGS As Integer = -1
 
-        Private GetEEPromAddress_Help As Integer = 0
-        Private GetMenuAddress_Help As Integer = 0
+        Private NextEEPromAddress As Integer = 0
+        Private NextMenuAddress As Integer = 0
 
 
         ''' <summary>
@@ -181,12 +181,12 @@ Public Class CameraAxe
         ''' </summary>
         Private fields() As FieldInfo = Me.GetType.GetFields
         Private Function GetEEPromAddress() As Integer
-            GetEEPromAddress = GetEEPromAddress_Help
-            GetEEPromAddress_Help += 1
+            GetEEPromAddress = NextEEPromAddress
+            NextEEPromAddress += 1
         End Function
         Private Function GetMenuAddress() As Integer
-            GetMenuAddress = GetMenuAddress_Help
-            GetMenuAddress_Help += 1
+            GetMenuAddress = NextMenuAddress
+            NextMenuAddress += 1
         End Function
 
         Public Sub New(ByVal advmenus As List(Of MenuNumbers))
@@ -735,7 +735,7 @@ Public Class CameraAxe
     ''' </summary>
     Public Shared Sub SendData(ByVal datas As String, Optional ByVal checkvalue As Boolean = True, Optional ByVal timeout As Integer = 150)
         Try
-            Dim alldatas As String = datas & Chr(13)
+            Dim alldatas As String = datas & ControlChars.Cr
             AnswerString = ""
             ' Earlier output must leave the driver buffer first, so the timeout below covers only
             ' this command.
@@ -748,11 +748,11 @@ Public Class CameraAxe
             ' AndAlso binds tighter than OrElse. The loop ends on no check and any CR-terminated
             ' line, on check and a line equal to what was sent (the device's echo), or on timeout.
             ' AnswerString is filled by the receive thread while this spins.
-            Do Until Not checkvalue AndAlso AnswerString.IndexOf(Chr(13)) > -1 OrElse checkvalue AndAlso AnswerString = alldatas OrElse swatch.ElapsedMilliseconds >= timeout
+            Do Until Not checkvalue AndAlso AnswerString.IndexOf(ControlChars.Cr) > -1 OrElse checkvalue AndAlso AnswerString = alldatas OrElse swatch.ElapsedMilliseconds >= timeout
             Loop
             ' A partial line counts as no answer, so callers such as GetAdvMenus see an empty
             ' string after a timeout.
-            If AnswerString.IndexOf(Chr(13)) < 0 Then AnswerString = ""
+            If AnswerString.IndexOf(ControlChars.Cr) < 0 Then AnswerString = ""
             WritedebugData("send time for cmd " & datas & " " & swatch.ElapsedMilliseconds & "ms", DebugLevel_Enum.warning)
         Catch ex As Exception
             WritedebugData(ex.ToString, DebugLevel_Enum.failure)
@@ -800,10 +800,10 @@ Public Class CameraAxe
             ' -D keeps avrdude from erasing the whole chip before writing flash.
             datas &= " -b57600 -D"
             datas &= " -Uflash:w:""" & Settings.builddir & "/" & Settings.tempname & ".hex"":i"
-            Dim myreader As New Stopwatch
-            myreader.Start()
+            Dim myStopwatch As New Stopwatch
+            myStopwatch.Start()
             If RunCMD(AvrDude, datas) = 0 Then
-                WritedebugData("uploaded in " & myreader.ElapsedMilliseconds & "ms", DebugLevel_Enum.always)
+                WritedebugData("uploaded in " & myStopwatch.ElapsedMilliseconds & "ms", DebugLevel_Enum.always)
                 Return True
             Else
                 WritedebugData("uploaded failed", DebugLevel_Enum.failure)
@@ -859,26 +859,23 @@ Public Class CameraAxe
                 tempdata.Add("#line 1 """ & myinofile.Name & """")
                 Do Until myreader.EndOfStream
                     Dim line As String = myreader.ReadLine.Trim
-                    Select Case line
-                        Case Else
-                            ' The first uselist item whose Tag occurs anywhere in the line wins. A
-                            ' tag contained in another tag must therefore come after it in
-                            ' uselist. The whole line is replaced, dropping anything after the
-                            ' tag.
-                            If line.IndexOf("#define USE") > -1 Then
-                                For Each item As UseList In Settings.uselist
-                                    If line.IndexOf(item.Tag) > -1 Then
-                                        If item.use Then
-                                            line = "#define " & item.Tag
-                                        Else
-                                            line = "//#define " & item.Tag
-                                        End If
-                                        Exit For
-                                    End If
-                                Next
+                    ' The first uselist item whose Tag occurs anywhere in the line wins. A
+                    ' tag contained in another tag must therefore come after it in
+                    ' uselist. The whole line is replaced, dropping anything after the
+                    ' tag.
+                    If line.IndexOf("#define USE") > -1 Then
+                        For Each item As UseList In Settings.uselist
+                            If line.IndexOf(item.Tag) > -1 Then
+                                If item.use Then
+                                    line = "#define " & item.Tag
+                                Else
+                                    line = "//#define " & item.Tag
+                                End If
+                                Exit For
                             End If
-                            tempdata.Add(line)
-                    End Select
+                        Next
+                    End If
+                    tempdata.Add(line)
                 Loop
                 myreader.Close()
             Next
@@ -1055,7 +1052,6 @@ Public Class CameraAxe
 
                     Return RunCMD(Settings.arduino_dir & "/hardware/tools/avr/bin/avr-gcc", datas)
                 ElseIf infilename.EndsWith(".cpp") Then
-                    CPPDatas = ""
                     CPPDatas &= " -c -g -Os -Wall -fno-exceptions -ffunction-sections -fdata-sections"
                     CPPDatas &= " -mmcu=" & Settings.mcu
                     CPPDatas &= " -DF_CPU=" & Settings.fclk
@@ -1119,33 +1115,33 @@ Public Class CameraAxe
 
             logdata = ""
             logdata &= "build 1 file" & vbCrLf
-            Dim lastfilename As String = ""
+            Dim linkfiles As String = ""
             ' tempname must end in .c or .cpp, since avrbuild picks the compiler from the input
             ' extension and returns -1 otherwise.
             Dim result As Integer = avrbuild(Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname, Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= """" & Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o"""
+            linkfiles &= """" & Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".o"""
 
             logdata &= "build 2 file" & vbCrLf
             result = avrbuild(Settings.arduino_dir & "/libraries/EEPROM/EEPROM.cpp", Settings.builddir & "/EEPROM/EEPROM.cpp.o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= " """ & Settings.builddir & "/EEPROM/EEPROM.cpp.o"""
+            linkfiles &= " """ & Settings.builddir & "/EEPROM/EEPROM.cpp.o"""
 
             logdata &= "build 3 file" & vbCrLf
 
             result = avrbuild(Settings.arduino_dir & "/libraries/DogmCA/DogmCA.cpp", Settings.builddir & "/DogmCA/DogmCA.cpp.o")
             If result < 0 Then GoTo error_compiling
 
-            lastfilename &= " """ & Settings.builddir & "/DogmCA/DogmCA.cpp.o"""
+            linkfiles &= " """ & Settings.builddir & "/DogmCA/DogmCA.cpp.o"""
 
             logdata &= "build dogmca utility" & vbCrLf
             For Each File As String In System.IO.Directory.GetFiles(Settings.arduino_dir & "/libraries/DogmCA/utility", "*.c")
                 Dim myfile As New System.IO.FileInfo(File)
                 result = avrbuild(myfile.FullName, Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o")
                 If result < 0 Then GoTo error_compiling
-                lastfilename &= " """ & Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o"""
+                linkfiles &= " """ & Settings.builddir & "/DogmCA/utility/" & myfile.Name & ".o"""
             Next
 
             logdata &= "compile core" & vbCrLf
@@ -1163,7 +1159,7 @@ Public Class CameraAxe
             logdata &= "build core" & vbCrLf
             ' GetFiles searches builddir only. The EEPROM, DogmCA and utility objects in
             ' subfolders therefore stay out of core.a and are linked directly through
-            ' lastfilename. The sketch object is skipped by name.
+            ' linkfiles. The sketch object is skipped by name.
             For Each file As String In System.IO.Directory.GetFiles(Settings.builddir, "*.c.o")
                 Dim myfile As New System.IO.FileInfo(file)
                 If myfile.Name <> Settings.tempname & ".o" Then
@@ -1181,11 +1177,11 @@ Public Class CameraAxe
 
             ' core.a comes last because the linker only takes archive members that objects named
             ' before it need.
-            lastfilename &= " """ & Settings.builddir & System.IO.Path.DirectorySeparatorChar & "core.a"""
+            linkfiles &= " """ & Settings.builddir & System.IO.Path.DirectorySeparatorChar & "core.a"""
 
             logdata &= "elfing" & vbCrLf
 
-            result = avrbuild(lastfilename, Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".elf")
+            result = avrbuild(linkfiles, Settings.builddir & System.IO.Path.DirectorySeparatorChar & Settings.tempname & ".elf")
 
             If result < 0 Then GoTo error_compiling
             ' .epp and .hex are both extracted from the same .elf, so the link must succeed first.
@@ -1227,8 +1223,7 @@ error_compiling:
             AddHandler myprocess.ErrorDataReceived, AddressOf proc_DataReceived
             AddHandler myprocess.OutputDataReceived, AddressOf proc_DataReceived
 
-            Dim retVal As Boolean
-            retVal = myprocess.Start()
+            myprocess.Start()
 
             ' Both streams are read asynchronously so a full pipe cannot block the tool. The
             ' parameterless WaitForExit also waits for this output to finish.
