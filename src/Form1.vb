@@ -88,7 +88,7 @@ Public Class Form1
                             DirectCast(m, ComboBox).Items.AddRange(CameraAxe.GetPortlist)
                             DirectCast(m, ComboBox).SelectedItem = CameraAxe.ArduinoSettings.comport
                         ElseIf m.Name = "TextBox1" Then
-                            m.Text = CameraAxe.ArduinoSettings.Arduino_dir
+                            m.Text = CameraAxe.ArduinoSettings.arduino_dir
                         End If
                     Next
                 Next
@@ -152,9 +152,9 @@ Public Class Form1
         Try
             Dim xmlfile As New XmlConfig(path)
             xmlfile.WriteValue("programsettings", "comport", CameraAxe.ArduinoSettings.comport)
-            xmlfile.WriteValue("programsettings", "arduino_dir", CameraAxe.ArduinoSettings.Arduino_dir)
-            xmlfile.WriteValue("programsettings", "mcu", CameraAxe.ArduinoSettings.Mcu)
-            xmlfile.WriteValue("programsettings", "fclk", CameraAxe.ArduinoSettings.Fclk)
+            xmlfile.WriteValue("programsettings", "arduino_dir", CameraAxe.ArduinoSettings.arduino_dir)
+            xmlfile.WriteValue("programsettings", "mcu", CameraAxe.ArduinoSettings.mcu)
+            xmlfile.WriteValue("programsettings", "fclk", CameraAxe.ArduinoSettings.fclk)
             xmlfile.WriteValue("programsettings", "maxflashsize", CameraAxe.ArduinoSettings.maxflashsize)
 
 
@@ -267,23 +267,23 @@ Public Class Form1
             Label1.Text = "current Setting: "
             Dim datas As New XmlConfig(filepath)
 
-            CameraAxe.ArduinoSettings.Arduino_dir = datas.ReadString("programsettings", "arduino_dir", Nothing)
-            CameraAxe.ArduinoSettings.Mcu = datas.ReadString("programsettings", "mcu", "atmega328p")
-            CameraAxe.ArduinoSettings.Fclk = datas.ReadString("programsettings", "fclk", "16000000L")
+            CameraAxe.ArduinoSettings.arduino_dir = datas.ReadString("programsettings", "arduino_dir", Nothing)
+            CameraAxe.ArduinoSettings.mcu = datas.ReadString("programsettings", "mcu", "atmega328p")
+            CameraAxe.ArduinoSettings.fclk = datas.ReadString("programsettings", "fclk", "16000000L")
             ' A non-numeric maxflashsize throws here. LoadData then returns False, and Label1
             ' keeps no file name.
             CameraAxe.ArduinoSettings.maxflashsize = CInt(datas.ReadString("programsettings", "maxflashsize", "30720"))
             CameraAxe.ArduinoSettings.comport = datas.ReadString("programsettings", "comport", "")
 
             Dim sectionname As String
-            Dim value As String
+            Dim key As String
 
             Dim sectionnames = datas.GetSectionNames("")
             For Each sectionname In sectionnames
                 If Not sectionname = "programsettings" Then
-                    For Each value In datas.GetSectionNames(sectionname)
-                        If Not value = "" Then
-                            SetControlValue(value, datas.ReadString(sectionname, value, Nothing))
+                    For Each key In datas.GetSectionNames(sectionname)
+                        If Not key = "" Then
+                            SetControlValue(key, datas.ReadString(sectionname, key, Nothing))
                         End If
                     Next
 

@@ -159,8 +159,7 @@ Public Class menu_settings
     ''' </summary>
     Private Sub BackgroundWorker1_DoWork(ByVal sender As System.Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles BackgroundWorker1.DoWork
         Dim arduino As New CameraAxe.Arduino
-        Dim settings As CameraAxe.Arduino.CompileSettingsStruct = e.Argument
-        arduino.Settings = settings
+        arduino.Settings = e.Argument
 
 
         BackgroundWorker1.ReportProgress(0, CompileState.Compile)
